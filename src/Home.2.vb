@@ -3,7 +3,7 @@
 ''' in a quality list. It also runs the options and download panels. Settings and the completed list
 ''' are kept in config.ini and dlog.ini in the startup folder.
 ''' </summary>
-Public Class Home
+Partial Public Class Home
     Dim WBHTMLchoose As String
     Dim LastUrl As String
     ''' <summary>
@@ -2512,6 +2512,7 @@ verg0:
     Private Sub CmdHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdHome.Click
         GBDownload.Visible = False
         GBOptions.Visible = False
+        GBSubtitles.Visible = False
         GBmedia.Visible = True
 
     End Sub
@@ -2519,12 +2520,21 @@ verg0:
     Private Sub CmdOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOptions.Click
         GBmedia.Visible = False
         GBDownload.Visible = False
+        GBSubtitles.Visible = False
         GBOptions.Visible = True
+    End Sub
+
+    Private Sub CmdSubtitles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSubtitles.Click
+        GBmedia.Visible = False
+        GBDownload.Visible = False
+        GBOptions.Visible = False
+        GBSubtitles.Visible = True
     End Sub
 
     Private Sub CmdMnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdMnDownload.Click
         GBOptions.Visible = False
         GBmedia.Visible = False
+        GBSubtitles.Visible = False
 
         ' The button colour is reset to WhiteSmoke each time the download panel opens.
         If CmdMnDownload.BackColor <> Color.WhiteSmoke Then

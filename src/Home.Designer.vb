@@ -78,12 +78,28 @@ Partial Class Home
         Me.T3 = New System.Windows.Forms.Timer(Me.components)
         Me.T4 = New System.Windows.Forms.Timer(Me.components)
         Me.WB2 = New System.Windows.Forms.WebBrowser()
+        Me.CmdSubtitles = New System.Windows.Forms.Button()
+        Me.GBSubtitles = New System.Windows.Forms.GroupBox()
+        Me.txtVideoUrl = New System.Windows.Forms.TextBox()
+        Me.btnCheckLink = New System.Windows.Forms.Button()
+        Me.btnAddSubtitles = New System.Windows.Forms.Button()
+        Me.lbSubtitles = New System.Windows.Forms.ListBox()
+        Me.txtLogBox = New System.Windows.Forms.TextBox()
+        Me.txtLoc = New System.Windows.Forms.TextBox()
+        Me.btn_BrowseLocation = New System.Windows.Forms.Button()
+        Me.btnGo = New System.Windows.Forms.Button()
+        Me.pbGo = New System.Windows.Forms.PictureBox()
+        Me.lblStatus = New System.Windows.Forms.Label()
+        Me.llInfo = New System.Windows.Forms.LinkLabel()
+        Me.bw = New System.ComponentModel.BackgroundWorker()
         Me.GBmedia.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         Me.GBOptions.SuspendLayout()
         CType(Me.TxtParallel, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.MenuStrip1.SuspendLayout()
         Me.GBDownload.SuspendLayout()
+        Me.GBSubtitles.SuspendLayout()
+        CType(Me.pbGo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'GBmedia
@@ -648,12 +664,142 @@ Partial Class Home
         Me.WB2.TabIndex = 3
         Me.WB2.Visible = False
         '
+        'CmdSubtitles
+        '
+        Me.CmdSubtitles.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.CmdSubtitles.FlatAppearance.BorderColor = System.Drawing.Color.Silver
+        Me.CmdSubtitles.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.CmdSubtitles.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.CmdSubtitles.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.CmdSubtitles.Location = New System.Drawing.Point(4, 151)
+        Me.CmdSubtitles.Name = "CmdSubtitles"
+        Me.CmdSubtitles.Size = New System.Drawing.Size(122, 32)
+        Me.CmdSubtitles.TabIndex = 46
+        Me.CmdSubtitles.Text = "Subtitles"
+        Me.CmdSubtitles.UseVisualStyleBackColor = False
+        '
+        'GBSubtitles
+        '
+        Me.GBSubtitles.Controls.Add(Me.txtVideoUrl)
+        Me.GBSubtitles.Controls.Add(Me.btnCheckLink)
+        Me.GBSubtitles.Controls.Add(Me.btnAddSubtitles)
+        Me.GBSubtitles.Controls.Add(Me.lbSubtitles)
+        Me.GBSubtitles.Controls.Add(Me.txtLogBox)
+        Me.GBSubtitles.Controls.Add(Me.txtLoc)
+        Me.GBSubtitles.Controls.Add(Me.btn_BrowseLocation)
+        Me.GBSubtitles.Controls.Add(Me.btnGo)
+        Me.GBSubtitles.Controls.Add(Me.pbGo)
+        Me.GBSubtitles.Controls.Add(Me.lblStatus)
+        Me.GBSubtitles.Controls.Add(Me.llInfo)
+        Me.GBSubtitles.Location = New System.Drawing.Point(138, 27)
+        Me.GBSubtitles.Name = "GBSubtitles"
+        Me.GBSubtitles.Size = New System.Drawing.Size(656, 230)
+        Me.GBSubtitles.TabIndex = 47
+        Me.GBSubtitles.TabStop = False
+        Me.GBSubtitles.Visible = False
+        '
+        'txtVideoUrl
+        '
+        Me.txtVideoUrl.Location = New System.Drawing.Point(16, 22)
+        Me.txtVideoUrl.Name = "txtVideoUrl"
+        Me.txtVideoUrl.Size = New System.Drawing.Size(400, 22)
+        Me.txtVideoUrl.TabIndex = 0
+        '
+        'btnCheckLink
+        '
+        Me.btnCheckLink.Location = New System.Drawing.Point(424, 20)
+        Me.btnCheckLink.Name = "btnCheckLink"
+        Me.btnCheckLink.Size = New System.Drawing.Size(100, 26)
+        Me.btnCheckLink.TabIndex = 1
+        Me.btnCheckLink.Text = "Check Link"
+        Me.btnCheckLink.UseVisualStyleBackColor = True
+        '
+        'btnAddSubtitles
+        '
+        Me.btnAddSubtitles.Location = New System.Drawing.Point(530, 20)
+        Me.btnAddSubtitles.Name = "btnAddSubtitles"
+        Me.btnAddSubtitles.Size = New System.Drawing.Size(110, 26)
+        Me.btnAddSubtitles.TabIndex = 2
+        Me.btnAddSubtitles.Text = "Add Subtitles"
+        Me.btnAddSubtitles.UseVisualStyleBackColor = True
+        '
+        'lbSubtitles
+        '
+        Me.lbSubtitles.HorizontalScrollbar = True
+        Me.lbSubtitles.Location = New System.Drawing.Point(16, 52)
+        Me.lbSubtitles.Name = "lbSubtitles"
+        Me.lbSubtitles.Size = New System.Drawing.Size(400, 88)
+        Me.lbSubtitles.TabIndex = 3
+        '
+        'txtLogBox
+        '
+        Me.txtLogBox.Location = New System.Drawing.Point(424, 52)
+        Me.txtLogBox.Multiline = True
+        Me.txtLogBox.Name = "txtLogBox"
+        Me.txtLogBox.ReadOnly = True
+        Me.txtLogBox.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.txtLogBox.Size = New System.Drawing.Size(216, 88)
+        Me.txtLogBox.TabIndex = 4
+        '
+        'txtLoc
+        '
+        Me.txtLoc.Location = New System.Drawing.Point(16, 150)
+        Me.txtLoc.Name = "txtLoc"
+        Me.txtLoc.Size = New System.Drawing.Size(400, 22)
+        Me.txtLoc.TabIndex = 5
+        '
+        'btn_BrowseLocation
+        '
+        Me.btn_BrowseLocation.Location = New System.Drawing.Point(424, 150)
+        Me.btn_BrowseLocation.Name = "btn_BrowseLocation"
+        Me.btn_BrowseLocation.Size = New System.Drawing.Size(28, 22)
+        Me.btn_BrowseLocation.TabIndex = 6
+        Me.btn_BrowseLocation.Text = "..."
+        Me.btn_BrowseLocation.UseVisualStyleBackColor = True
+        '
+        'btnGo
+        '
+        Me.btnGo.Location = New System.Drawing.Point(16, 184)
+        Me.btnGo.Name = "btnGo"
+        Me.btnGo.Size = New System.Drawing.Size(150, 32)
+        Me.btnGo.TabIndex = 7
+        Me.btnGo.Text = "Start Transfer"
+        Me.btnGo.UseVisualStyleBackColor = True
+        '
+        'pbGo
+        '
+        Me.pbGo.Location = New System.Drawing.Point(172, 184)
+        Me.pbGo.Name = "pbGo"
+        Me.pbGo.Size = New System.Drawing.Size(32, 32)
+        Me.pbGo.TabIndex = 8
+        Me.pbGo.TabStop = False
+        '
+        'lblStatus
+        '
+        Me.lblStatus.AutoSize = True
+        Me.lblStatus.Location = New System.Drawing.Point(212, 193)
+        Me.lblStatus.Name = "lblStatus"
+        Me.lblStatus.Size = New System.Drawing.Size(0, 14)
+        Me.lblStatus.TabIndex = 9
+        '
+        'llInfo
+        '
+        Me.llInfo.AutoSize = True
+        Me.llInfo.Location = New System.Drawing.Point(600, 193)
+        Me.llInfo.Name = "llInfo"
+        Me.llInfo.Size = New System.Drawing.Size(32, 14)
+        Me.llInfo.TabIndex = 10
+        Me.llInfo.TabStop = True
+        Me.llInfo.Text = "Help"
+        '
         'Home
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 14.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(799, 260)
+        Me.Controls.Add(Me.CmdSubtitles)
+        Me.Controls.Add(Me.GBSubtitles)
         Me.Controls.Add(Me.CmdMnDownload)
         Me.Controls.Add(Me.GBDownload)
         Me.Controls.Add(Me.CmdHome)
@@ -680,6 +826,9 @@ Partial Class Home
         Me.MenuStrip1.ResumeLayout(False)
         Me.MenuStrip1.PerformLayout()
         Me.GBDownload.ResumeLayout(False)
+        Me.GBSubtitles.ResumeLayout(False)
+        Me.GBSubtitles.PerformLayout()
+        CType(Me.pbGo, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -738,5 +887,19 @@ Partial Class Home
     Friend WithEvents ChkUpdt As System.Windows.Forms.CheckBox
     Friend WithEvents Cmd_Paste As System.Windows.Forms.Button
     Friend WithEvents WB2 As System.Windows.Forms.WebBrowser
+    Friend WithEvents CmdSubtitles As System.Windows.Forms.Button
+    Friend WithEvents GBSubtitles As System.Windows.Forms.GroupBox
+    Friend WithEvents txtVideoUrl As System.Windows.Forms.TextBox
+    Friend WithEvents btnCheckLink As System.Windows.Forms.Button
+    Friend WithEvents btnAddSubtitles As System.Windows.Forms.Button
+    Friend WithEvents lbSubtitles As System.Windows.Forms.ListBox
+    Friend WithEvents txtLogBox As System.Windows.Forms.TextBox
+    Friend WithEvents txtLoc As System.Windows.Forms.TextBox
+    Friend WithEvents btn_BrowseLocation As System.Windows.Forms.Button
+    Friend WithEvents btnGo As System.Windows.Forms.Button
+    Friend WithEvents pbGo As System.Windows.Forms.PictureBox
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents llInfo As System.Windows.Forms.LinkLabel
+    Friend WithEvents bw As System.ComponentModel.BackgroundWorker
 
 End Class

@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.IO
 Imports System.Threading
 
-Public Class Home
+Partial Public Class Home
 #Region "DELEGATES"
     ''' <summary>
     ''' Signatures must match the subs they wrap so those subs can pass themselves to Invoke.
@@ -11,6 +11,8 @@ Public Class Home
     Private Delegate Sub FormComponent_SetNotAccessible_D(ByVal FormComponent As Object)
     Private Delegate Sub FormComponent_SetAccessible_D(ByVal FormComponent As Object)
 #End Region
+
+    Private Event updt_Delegate_DoWork_Download(ByVal lbl As Label, ByVal str As String)
 
     Private Sub btn_BrowseLocation_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_BrowseLocation.Click
         Dim oFolder As New FolderBrowserDialog
@@ -81,6 +83,53 @@ Public Class Home
                         "2. Find the link that would allow you to download that video (Firefox: Middle-Click, then Copy Link Location." & vbNewLine & _
                         "3. Paste that link into the text box and click 'Check Link'")
     End Sub
+
+#Region "Link Functions"
+    ''' <summary>
+    ''' The link's absolute address when it points at an .mp4 or .avi file, else Nothing.
+    ''' </summary>
+    Private Function FindAbsLocation(ByVal link As String) As String
+        Dim address As Uri = Nothing
+        If Not Uri.TryCreate(link.Trim, UriKind.Absolute, address) Then Return Nothing
+        Select Case Path.GetExtension(address.AbsolutePath).ToLower
+            Case ".mp4", ".avi"
+                Return address.AbsoluteUri
+        End Select
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Reads the page in txtVideoUrl and returns the absolute address of each .srt link, in page
+    ''' order.
+    ''' </summary>
+    Private Function FindSubtitles() As List(Of String)
+        Dim page As New Uri(txtVideoUrl.Text.Trim)
+        Dim found As New List(Of String)
+        Dim links = System.Text.RegularExpressions.Regex.Matches(RiceviPagina(page.AbsoluteUri), "href\s*=\s*[""']([^""']+\.srt)[""']", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+        For Each link As System.Text.RegularExpressions.Match In links
+            found.Add(New Uri(page, link.Groups(1).Value).AbsoluteUri)
+        Next
+        Return found
+    End Function
+
+    ''' <summary>
+    ''' The folder with a trailing "\", as CmdFBpath_Click makes it.
+    ''' </summary>
+    Private Function FixDir(ByVal path As String) As String
+        If Not path.EndsWith("\") Then path = path & "\"
+        Return path
+    End Function
+
+    ''' <summary>
+    ''' Downloads the address into the file and returns when it is done; a file already there is
+    ''' replaced.
+    ''' </summary>
+    Private Shared Sub Static_DownloadFile(ByVal address As String, ByVal file As String)
+        Using client As New Net.WebClient
+            client.DownloadFile(address, file)
+        End Using
+    End Sub
+#End Region
 
 #Region "Worker Events"
 
@@ -168,6 +217,15 @@ Public Class Home
             lblStatus.Text = str
         End If
 
+    End Sub
+
+    Private Sub txtLogBox_ModifyText(ByVal lbl As Label, ByVal str As String)
+        ' Like lblStatus_ModifyText, a call from the worker thread re-enters on the UI thread.
+        If txtLogBox.InvokeRequired Then
+            txtLogBox.Invoke(New lblStatus_ModifyText_D(AddressOf txtLogBox_ModifyText), New Object() {lbl, str})
+        Else
+            txtLogBox.AppendText(str & vbNewLine)
+        End If
     End Sub
 
     Private Sub FormComponent_SetNotAccessible(ByVal FormComponent As Object)

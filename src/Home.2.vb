@@ -2610,25 +2610,25 @@ verg0:
 
 
         ' Status texts in column 2 are compared with vettlang entries elsewhere, so they are
-        ' rewritten after a change: "0%" gives vettlang(2), "100%" gives vettlang(1), and anything
+        ' rewritten after a change: "0%" gives vettlang(2), "100 %" gives vettlang(1), and anything
         ' else gives vettlang(0). Runs only when there are two or more rows.
         If ProgressControl1.ListPX.Items.Count - 1 > 0 Then
 
             Dim i As Byte
             For i = 0 To CByte(ProgressControl1.ListPX.Items.Count - 1)
                 Dim y As String
-                y = ProgressControl1.ListPX.Items(1).SubItems(vettprogindex(i)).Text
+                y = ProgressControl1.ListPX.Items(i).SubItems(1).Text
 
                 Select Case y
 
                     Case "0%"
-                        ProgressControl1.ListPX.Items(2).SubItems(vettprogindex(i)).Text = vettlang(2)
+                        ProgressControl1.ListPX.Items(i).SubItems(2).Text = vettlang(2)
 
-                    Case "100%"
-                        ProgressControl1.ListPX.Items(2).SubItems(vettprogindex(i)).Text = vettlang(1)
+                    Case "100 %"
+                        ProgressControl1.ListPX.Items(i).SubItems(2).Text = vettlang(1)
 
                     Case Else
-                        ProgressControl1.ListPX.Items(2).SubItems(vettprogindex(i)).Text = vettlang(0)
+                        ProgressControl1.ListPX.Items(i).SubItems(2).Text = vettlang(0)
                 End Select
             Next
 

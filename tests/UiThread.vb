@@ -95,20 +95,56 @@ Module UiThread
     End Function
 
     ''' <summary>
-    ''' Writes config.ini and dlog.ini beside the program, as Home_Load reads them, and opens a new
-    ''' main window on them. A window left open by an earlier test is closed first.
+    ''' Writes config.ini and dlog.ini beside the program (unless configLine is Nothing), and opens a
+    ''' new main window on them. A window left open by an earlier test is closed first. With wait
+    ''' False the load is not waited for, as it may show a message box.
     ''' </summary>
-    Public Function OpenHome(ByVal configLine As String, Optional ByVal dlog As String = "") As Home
+    Public Function OpenHome(ByVal configLine As String, Optional ByVal dlog As String = "", Optional ByVal wait As Boolean = True) As Home
         Dim folder As String = Application.StartupPath
         Run(Sub()
                 If Global.OneBoxDownloader.My.MyProject.Forms.m_Home IsNot Nothing Then Main.Dispose()
             End Sub)
-        File.WriteAllText(Path.Combine(folder, "config.ini"), configLine)
-        File.WriteAllText(Path.Combine(folder, "dlog.ini"), dlog)
-        Return Run(Function()
-                       Main.Show()
-                       Return Main
-                   End Function)
+        If configLine IsNot Nothing Then
+            File.WriteAllText(Path.Combine(folder, "config.ini"), configLine)
+            File.WriteAllText(Path.Combine(folder, "dlog.ini"), dlog)
+        End If
+        Dim home As Home = Run(Function() Main)
+        If wait Then Run(AddressOf home.Show) Else Post(AddressOf home.Show)
+        Return home
+    End Function
+
+    ''' <summary>Types the address into the address box and presses the download button.</summary>
+    Public Sub FindLinks(ByVal home As Home, ByVal address As String)
+        Run(Sub()
+                home.TxtURL.Text = address
+                home.CmdDownload.PerformClick()
+            End Sub)
+    End Sub
+
+    ''' <summary>Finds the links of a youtube stand-in page and downloads the chosen quality.</summary>
+    Public Sub DownloadQuality(ByVal home As Home, ByVal video As String, ByVal quality As Integer)
+        FindLinks(home, "http://www.youtube.com/watch?v=" & video)
+        Run(Sub()
+                home.CmbChooseDownload.SelectedIndex = quality
+                home.CmdDownload02.PerformClick()
+            End Sub)
+    End Sub
+
+    ''' <summary>The status text of each row of the progress list.</summary>
+    Public Function Statuses(ByVal home As Home) As String()
+        Return Run(Function() home.ProgressControl1.ListPX.Items.Cast(Of ListViewItem)().Select(Function(row) row.SubItems(2).Text).ToArray())
+    End Function
+
+    ''' <summary>Waits until every row of the progress list is completed or cancelled.</summary>
+    Public Sub WaitForDownloads(ByVal home As Home)
+        Assert.True(WaitFor(Function() Statuses(home).All(Function(s) s = vettlang(1) OrElse s = vettlang(20)), 60), "downloads did not end")
+    End Sub
+
+    ''' <summary>A copy of a stand-in script from stubs/ in a new folder, where it writes its log.</summary>
+    Public Function StubCopy(ByVal name As String) As String
+        Dim copy As String = Path.Combine(NewFolder().TrimEnd("\"c), name)
+        File.Copy(Path.Combine(Application.StartupPath, "..", "..", "..", "..", "stubs", name), copy)
+        Return copy
     End Function
 
     ''' <summary>A new empty folder, with the trailing "\" that CmdFBpath_Click gives it.</summary>

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Threading
 Imports OneBoxDownloader
+Imports OneBoxDownloader.Modulo
 
 ''' <summary>
 ''' Runs the program's forms on one long-lived UI thread with a message loop, as the program runs
@@ -101,6 +102,9 @@ Module UiThread
     ''' </summary>
     Public Function OpenHome(ByVal configLine As String, Optional ByVal dlog As String = "", Optional ByVal wait As Boolean = True) As Home
         Dim folder As String = Application.StartupPath
+        Dim clients = {W, W1, W2, W3, W4}
+        Run(Sub() Array.ForEach(clients, Sub(client) client.CancelAsync()))
+        WaitFor(Function() Not clients.Any(Function(client) client.IsBusy))
         Run(Sub()
                 If Global.OneBoxDownloader.My.MyProject.Forms.m_Home IsNot Nothing Then Main.Dispose()
             End Sub)
@@ -113,9 +117,10 @@ Module UiThread
         Return home
     End Function
 
-    ''' <summary>Types the address into the address box and presses the download button.</summary>
+    ''' <summary>Opens the Home panel, types the address and presses the download button.</summary>
     Public Sub FindLinks(ByVal home As Home, ByVal address As String)
         Run(Sub()
+                home.CmdHome.PerformClick()
                 home.TxtURL.Text = address
                 home.CmdDownload.PerformClick()
             End Sub)

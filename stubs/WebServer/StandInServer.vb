@@ -132,7 +132,7 @@ Public Class StandInServer
 
     Private Shared Sub Send(ByVal stream As Stream, ByVal status As String, ByVal type As String, ByVal length As Integer)
         Dim head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & "Content-Type: " & type & vbCrLf &
-            "Content-Length: " & length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+            "Content-Length: " & length & vbCrLf & "Connection: close" & vbCrLf & "Proxy-Connection: close" & vbCrLf & vbCrLf)
         stream.Write(head, 0, head.Length)
     End Sub
 End Class

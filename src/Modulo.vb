@@ -412,10 +412,11 @@ Module Modulo
     End Sub
 
     ''' <summary>
-    ''' Opens the download folder in Explorer; a missing folder is ignored without a message.
+    ''' Opens the download folder in Explorer; a missing folder is ignored without a message. The folder
+    ''' is handed on without its trailing "\", which Mono reads as an unfinished escape.
     ''' </summary>
     Public Sub GOFOLDER()
-        If Directory.Exists(Home.TxtPathDownloads.Text) Then Process.Start("explorer.exe", Home.TxtPathDownloads.Text)
+        If Directory.Exists(Home.TxtPathDownloads.Text) Then Process.Start("explorer.exe", Home.TxtPathDownloads.Text.TrimEnd("\"c))
     End Sub
     ''' <summary>
     ''' Starts the first slot whose vettwebstat flag is set and clears that flag. The slot uses the

@@ -145,10 +145,15 @@ Module UiThread
         Assert.True(WaitFor(Function() Statuses(home).All(Function(s) s = vettlang(1) OrElse s = vettlang(20)), 60), "downloads did not end")
     End Sub
 
-    ''' <summary>A copy of a stand-in script from stubs/ in a new folder, where it writes its log.</summary>
-    Public Function StubCopy(ByVal name As String) As String
-        Dim copy As String = Path.Combine(NewFolder().TrimEnd("\"c), name)
-        File.Copy(Path.Combine(Application.StartupPath, "..", "..", "..", "..", "stubs", name), copy)
+    ''' <summary>
+    ''' A copy of a stand-in script from stubs/ in the folder (a new one by default), where it writes
+    ''' its log; an earlier log there is removed.
+    ''' </summary>
+    Public Function StubCopy(ByVal name As String, Optional ByVal folder As String = Nothing) As String
+        If folder Is Nothing Then folder = NewFolder().TrimEnd("\"c)
+        Dim copy As String = Path.Combine(folder, name)
+        File.Copy(Path.Combine(Application.StartupPath, "..", "..", "..", "..", "stubs", name), copy, True)
+        File.Delete(Path.ChangeExtension(copy, ".log"))
         Return copy
     End Function
 

@@ -100,11 +100,12 @@ Partial Public Class Home
 
     ''' <summary>
     ''' Reads the page in txtVideoUrl and returns the absolute address of each .srt link, in page
-    ''' order.
+    ''' order; the list is empty when the text is not an absolute address.
     ''' </summary>
     Private Function FindSubtitles() As List(Of String)
-        Dim page As New Uri(txtVideoUrl.Text.Trim)
+        Dim page As Uri = Nothing
         Dim found As New List(Of String)
+        If Not Uri.TryCreate(txtVideoUrl.Text.Trim, UriKind.Absolute, page) Then Return found
         Dim links = System.Text.RegularExpressions.Regex.Matches(RiceviPagina(page.AbsoluteUri), "href\s*=\s*[""']([^""']+\.srt)[""']", System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         For Each link As System.Text.RegularExpressions.Match In links
             found.Add(New Uri(page, link.Groups(1).Value).AbsoluteUri)

@@ -44,4 +44,14 @@ Public Class SubtitleTests
         Assert.StartsWith("Video Found.", AnswerMessage())
         Assert.Equal(0, Run(Function() home.lbSubtitles.Items.Count))
     End Sub
+
+    <Fact>
+    Public Sub AnEmptyLinkFindsNoSubtitles()
+        Dim home = OpenHome(Config())
+        Run(Sub() home.CmdSubtitles.PerformClick())
+        Post(Sub() home.btnCheckLink.PerformClick())
+        Assert.StartsWith("No Source Found", AnswerMessage())
+        Assert.Equal("No Subtitles Found. continue?", AnswerMessage())
+        Assert.Equal(0, Run(Function() home.lbSubtitles.Items.Count))
+    End Sub
 End Class

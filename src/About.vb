@@ -65,8 +65,15 @@ Public Class about
 
     End Function
     Private Sub CmdChkVer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdChkVer.Click
-        ' Runs on the UI thread, so the window stays frozen until the reply arrives.
-        Dim val As String = RiceviPagina("http://taldenia.altervista.org/vdeoboxdownloader/checkforupdates.html")
+        ' Runs on the UI thread, so the window stays frozen until the reply arrives. A network
+        ' error is shown instead of the version.
+        Dim val As String
+        Try
+            val = RiceviPagina("http://taldenia.altervista.org/vdeoboxdownloader/checkforupdates.html")
+        Catch ex As Net.WebException
+            MsgBox(ex.Message, vbExclamation)
+            Exit Sub
+        End Try
 
         ' Keeps the text between the first colon and the next "<", so "ver:2.1</p>" gives "2.1";
         ' with no colon nothing is cut.

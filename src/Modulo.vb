@@ -845,15 +845,19 @@ Module Modulo
         Dim curlatc As Byte
         Dim currentversion As Byte
         currentversion = 5
-        HTML = RiceviPagina("http://updates.example/vdeoboxdownloader/checkforupdates.html")
+        ' Without a connection to the update page there is nothing to announce.
+        Try
+            HTML = RiceviPagina("http://updates.example/vdeoboxdownloader/checkforupdates.html")
+        Catch ex As Net.WebException
+            Exit Sub
+        End Try
         x = HTML.IndexOf(":") + 1
         HTML = HTML.Remove(0, x)
         x = HTML.IndexOf("<")
         version = HTML.Substring(0, x)
         HTML = HTML.Remove(0, x + 4)
         x = HTML.IndexOf("<")
-        ' Text that does not convert to a value in the Byte range throws here. Exceptions from
-        ' RiceviPagina are not caught either, so a network failure reaches the caller.
+        ' Text that does not convert to a value in the Byte range throws here.
         curlatc = HTML.Remove(x)
         If curlatc > currentversion Then
             MsgBox(vettlang(19) & version, MsgBoxStyle.Information)

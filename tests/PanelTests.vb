@@ -110,6 +110,10 @@ Public Class PanelTests
         Post(Sub() dialog.CmdChkVer.PerformClick())
         Dim message = AnswerMessage()
         Assert.Equal(vettlang(19) & Web.Version, message)
+        Offline(Sub()
+                    Post(Sub() dialog.CmdChkVer.PerformClick())
+                    Assert.DoesNotContain(Web.Version, AnswerMessage())
+                End Sub)
         Run(Sub() dialog.Close())
     End Sub
 End Class

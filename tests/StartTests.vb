@@ -21,6 +21,7 @@ Public Class StartTests
         Web.Build = 5
         Try
             Run(AddressOf CHKNewUPDATES)
+            Offline(Sub() Run(AddressOf CHKNewUPDATES))
             Assert.Empty(Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm"))
         Finally
             Web.Build = 7

@@ -41,6 +41,19 @@ Module UiThread
         AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() host.Invoke(New Action(AddressOf Application.ExitThread))
     End Sub
 
+    ''' <summary>Runs the work with the network out of reach: the proxy is a closed port.</summary>
+    Public Sub Offline(ByVal work As Action)
+        Dim closed As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        closed.Start()
+        closed.Stop()
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & CType(closed.LocalEndpoint, Net.IPEndPoint).Port)
+        Try
+            work()
+        Finally
+            Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & Web.Port)
+        End Try
+    End Sub
+
     Public Function Run(Of T)(ByVal work As Func(Of T)) As T
         Start()
         Return CType(host.Invoke(work), T)

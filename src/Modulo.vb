@@ -85,10 +85,10 @@ Module Modulo
         End If
     End Sub
     ''' <summary>
-    ''' Runs when slot 0 finishes. e.Error and e.Cancelled are not read, so a row is logged as
-    ''' completed unless its status already equals vettlang(20). In that case the slot is only
-    ''' freed. While semaforoCL is set, the row is left alone and vettsemCL(0) records the
-    ''' completion.
+    ''' Runs when slot 0 finishes. A download that failed or was cancelled is marked vettlang(20),
+    ''' and a row is logged as completed unless its status equals vettlang(20). In that case the
+    ''' slot is only freed. While semaforoCL is set, the row is left alone and vettsemCL(0)
+    ''' records the completion.
     ''' </summary>
     Public Sub W_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles W.DownloadFileCompleted
         Dim xi, parallelX As Byte
@@ -97,6 +97,7 @@ Module Modulo
         If semaforoCL = False Then
             Home.T0.Enabled = False
             Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(3).Text = "0"
+            If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
                 ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
@@ -173,6 +174,7 @@ Module Modulo
         If semaforoCL = False Then
             Home.T1.Enabled = False
             Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(3).Text = "0"
+            If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
                 ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
@@ -242,6 +244,7 @@ Module Modulo
         If semaforoCL = False Then
             Home.T2.Enabled = False
             Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(3).Text = "0"
+            If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
                 ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
@@ -310,6 +313,7 @@ Module Modulo
         If semaforoCL = False Then
             Home.T3.Enabled = False
             Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(3).Text = "0"
+            If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
                 ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
@@ -378,6 +382,7 @@ Module Modulo
         If semaforoCL = False Then
             Home.T4.Enabled = False
             Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(3).Text = "0"
+            If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
                 ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())

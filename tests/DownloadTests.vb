@@ -54,6 +54,14 @@ Public Class DownloadTests
                 Assert.Equal("Stand-in clip j3.mp4", home.Controldcompleted1.ListDX.Items(0).SubItems(1).Text)
             End Sub)
         Assert.Equal(1800 * 1024, New FileInfo(folder & "Stand-in clip j3.mp4").Length)
+
+        FindLinks(home, "http://www.youtube.com/watch?v=lost")
+        Offline(Sub()
+                    Run(Sub() home.CmdDownload02.PerformClick())
+                    WaitForDownloads(home)
+                End Sub)
+        Assert.Equal({vettlang(1), vettlang(20)}, Statuses(home))
+        Assert.Equal(1, Run(Function() home.Controldcompleted1.ListDX.Items.Count))
     End Sub
 
     <Fact>

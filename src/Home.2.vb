@@ -948,8 +948,8 @@ Partial Public Class Home
                         ' before the first space as the extension for some links.
                         CmbChooseDownload.Items.Add(ext & "   || " & nomedef)
 
-                        ' Copies "signature=value" up to the next &. It is appended last, with its
-                        ' own &.
+                        ' Copies "signature=value" up to the next & or the end. It is appended
+                        ' last, with its own &.
                         inizio = riga.IndexOf("signature=")
                         ext = riga.Remove(0, inizio)
 
@@ -957,8 +957,9 @@ Partial Public Class Home
                             inizio = ext.IndexOf("&")
                             ext = ext.Remove(inizio)
                         Else
-                            inizio = ext.IndexOf("&")
-                            ext = ext.Remove(inizio)
+                            ' The signature is the entry's last parameter and runs to its end.
+                            inizio = ext.Length
+                            ext = ext.Substring(0, inizio)
                         End If
 
                         scansionedef = scansionedef + "&" + ext

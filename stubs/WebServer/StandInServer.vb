@@ -77,7 +77,7 @@ Public Class StandInServer
         ElseIf host.EndsWith("youtube.com") AndAlso resource = "/watch" Then
             id = address.Query.Substring(address.Query.IndexOf("v=") + 2).Split("&"c)(0)
             SendText(stream, "<html><head><meta name=""title"" content=""Stand-in clip " & id & """></head><body><script>" &
-                     "var config = {""url_encoded_fmt_stream_map"": """ & StreamEntry(id, 22) & "," & StreamEntry(id, 18) & """};</script></body></html>")
+                     "var config = {""url_encoded_fmt_stream_map"": """ & StreamEntry(id, 22) & "\u0026type=video," & StreamEntry(id, 18) & """};</script></body></html>")
         ElseIf host = "player.vimeo.com" AndAlso resource.StartsWith("/video/") Then
             SendText(stream, "{""video"":{""id"":" & id & ",""title"":""Vimeo clip " & id & """,""owner"":""stand-in""}," &
                      """request"":{""files"":{""progressive"":[" &
@@ -101,12 +101,13 @@ Public Class StandInServer
     End Sub
 
     ''' <summary>
-    ''' One entry of the stream map, escaped as the page carries it. The file's size in KB is the
-    ''' itag times 100, so each quality has its own size.
+    ''' One entry of the stream map, escaped as the page carries it, up to its signature: the page
+    ''' adds a type after the first entry only. The file's size in KB is the itag times 100, so each
+    ''' quality has its own size.
     ''' </summary>
     Private Shared Function StreamEntry(ByVal id As String, ByVal itag As Integer) As String
         Return "url=http%3A%2F%2Fr1.googlevideo.com%2Fmedia%2F" & itag * 100 & "%2Fvideoplayback%3Fid%3D" & id &
-            "%26itag%3D" & itag & "%26fpoq%3D1\u0026sig=S" & itag & id & "\u0026type=video"
+            "%26itag%3D" & itag & "%26fpoq%3D1\u0026sig=S" & itag & id
     End Function
 
     Private Shared Sub SendText(ByVal stream As Stream, ByVal text As String)

@@ -2900,13 +2900,13 @@ verg0:
                 Dim campi(7) As String
                 ' Scans from the next row and stops at the first queued row or at the end of the
                 ' list.
-                Do
+                Do Until p >= ProgressControl1.ListPX.Items.Count Or vero = True
                     If ProgressControl1.ListPX.Items(p).SubItems(2).Text = vettlang(23) Then
                         vero = True
                         j = p
                     End If
                     p = p + 1
-                Loop Until p >= ProgressControl1.ListPX.Items.Count Or vero = True
+                Loop
 
                 If vero = True Then
                     semaforoCL = True

@@ -28,6 +28,8 @@ Public Class QueueTests
             Assert.Equal({"Stand-in clip a.mp4", "Stand-in clip b.mp4", "Stand-in clip d.mp4", "Stand-in clip c.mp4"}, Names(home))
             Press(home, 2, home.CmdDownQ)
             Assert.Equal({"Stand-in clip a.mp4", "Stand-in clip b.mp4", "Stand-in clip c.mp4", "Stand-in clip d.mp4"}, Names(home))
+            Press(home, 3, home.CmdDownQ)
+            Assert.Equal({"Stand-in clip a.mp4", "Stand-in clip b.mp4", "Stand-in clip c.mp4", "Stand-in clip d.mp4"}, Names(home))
 
             Assert.True(WaitFor(Function() Statuses(home)(0) = vettlang(0)))
             Press(home, 0, home.Cmdcanceldown)

@@ -3073,7 +3073,7 @@ verg0:
                         vettwebstat(cont) = True
                     End If
                     cont = cont + 1
-                Loop While dif <> 0
+                Loop Until cont > 4 Or dif = 0
             End If
 
             If ProgressControl1.ListPX.Items.Count > 0 Then

@@ -13,6 +13,14 @@ Public Class QueueTests
             End Sub)
     End Sub
 
+    Private Shared Sub SetParallel(ByVal home As Home, ByVal count As Integer)
+        Run(Sub()
+                home.CmdOptions.PerformClick()
+                home.TxtParallel.Value = count
+                home.CmdParallelOK.PerformClick()
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub QueuedRowsMoveStartInTurnAndClearingShiftsTheirIndices()
         Web.ChunkDelay = 20
@@ -59,24 +67,27 @@ Public Class QueueTests
             Assert.Equal({0, 1, 255}, Run(Function() vettprogindex.Take(3).Select(Function(q) CInt(q)).ToArray()))
             Assert.Equal(vettlang(23), Statuses(home)(2))
 
-            Run(Sub()
-                    home.CmdOptions.PerformClick()
-                    home.TxtParallel.Value = 3
-                    home.CmdParallelOK.PerformClick()
-                End Sub)
+            SetParallel(home, 3)
             Assert.Equal(2, CInt(ParallelD))
             Assert.Equal(2, CInt(Run(Function() vettprogindex(2))))
             Assert.NotEqual(vettlang(23), Statuses(home)(2))
             WaitForDownloads(home)
 
-            Run(Sub()
-                    home.CmdOptions.PerformClick()
-                    home.TxtParallel.Value = 1
-                    home.CmdParallelOK.PerformClick()
-                End Sub)
+            SetParallel(home, 1)
             Assert.Equal(1, vettwebstat.Count(Function(slot) slot))
+
+            ' Lowered and raised twice while all five slots are busy.
+            SetParallel(home, 5)
+            For Each video In {"q0", "q1", "q2", "q3", "q4"}
+                DownloadQuality(home, video, 1)
+            Next
+            For Each count In {1, 5, 1, 5}
+                SetParallel(home, count)
+            Next
+            WaitForDownloads(home)
         Finally
             Web.ChunkDelay = 2
         End Try
     End Sub
+
 End Class

@@ -539,7 +539,11 @@ Module Modulo
         Dim cont, cont2, index1, index2, parallelX As Byte
         Dim ext As ListViewItem
         If Home.Rdb1.Checked = True Then
-            If Directory.Exists(Home.TxtPathDownloads.Text) Then
+            ' Row indexes are held as Byte, with 255 as the free marker, and the queue has 250
+            ' places, so no row is added past index 254 or to a full queue.
+            If Home.ProgressControl1.ListPX.Items.Count >= 255 Or vettqueue(249) <> 255 Then
+                MsgBox(vettlang(34), MsgBoxStyle.Exclamation)
+            ElseIf Directory.Exists(Home.TxtPathDownloads.Text) Then
                 If File.Exists(Home.TxtPathDownloads.Text & id) = False Then
                     Home.CmdMnDownload.BackColor = Color.MistyRose
                     Dim a As String() = New String() {id, "0%", vettlang(2), "0", "0", LastUrl, FinalURL, "0"}

@@ -90,4 +90,20 @@ Public Class QueueTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AFullListTakesNoMoreRows()
+        Dim folder = NewFolder()
+        Try
+            Dim home = OpenHome(Config(folder:=folder, parallel:=5))
+            For video = 1 To 255
+                FindLinks(home, "http://www.ehow.com/video_" & video & "_knot.html")
+            Next
+            Post(Sub() FindLinks(home, "http://www.ehow.com/video_256_knot.html"))
+            Assert.Equal(vettlang(34), AnswerMessage())
+            Assert.Equal(255, Statuses(home).Length)
+            WaitForDownloads(home)
+        Finally
+            IO.Directory.Delete(folder.TrimEnd("\"c), True)
+        End Try
+    End Sub
 End Class

@@ -52,6 +52,7 @@ Partial Public Class Home
     End Sub
 
     Private Sub btnGo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnGo.Click
+        RemoveHandler bw.RunWorkerCompleted, AddressOf bw_DoneDownload
         AddHandler bw.RunWorkerCompleted, AddressOf bw_DoneDownload
 
         'Disable Fields
@@ -62,11 +63,12 @@ Partial Public Class Home
 
         'register delegate between bw_DoWorkDownload() and lblStatus_ModifyText_D()
 
+        RemoveHandler bw.DoWork, AddressOf bw_DoWorkDownload
         AddHandler bw.DoWork, AddressOf bw_DoWorkDownload
 
-        'Begin Worker Work
+        'Begin Worker Work; the folder and the links are read here, on the thread that owns them
 
-        bw.RunWorkerAsync()
+        bw.RunWorkerAsync({txtLoc.Text, lbSubtitles.Items.Cast(Of Object).ToArray()})
     End Sub
 
     Private Sub btnAddSubtitles_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAddSubtitles.Click
@@ -137,11 +139,13 @@ Partial Public Class Home
     Private Sub bw_DoWorkDownload(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         ''register delegate between lblStatus_ModifyText_D() and updt_Delegate_DoWork_Download()
 
+        RemoveHandler updt_Delegate_DoWork_Download, AddressOf lblStatus_ModifyText
         AddHandler updt_Delegate_DoWork_Download, AddressOf lblStatus_ModifyText
 
         ''register delegate between txtLogBox_ModifyText_D() and updt_Delegate_DoWork_Download() 
         ''to show that current file is being downloaded if the actual file is being downloaded
 
+        RemoveHandler updt_Delegate_DoWork_Download, AddressOf txtLogBox_ModifyText
         AddHandler updt_Delegate_DoWork_Download, AddressOf txtLogBox_ModifyText
 
         ''call a delegate for lblStatus_ModifyText
@@ -156,11 +160,11 @@ Partial Public Class Home
         Dim SubtitleFile As String
 
 
-        ' Errors are shown here and swallowed, so bw_DoneDownload still runs and reports "Download
+        ' Errors are shown here and passed on, so bw_DoneDownload does not report "Download
         ' Finished." after a failure.
         Try
             'Set File location
-            FileLoc = FixDir(txtLoc.Text)
+            FileLoc = FixDir(e.Argument(0))
 
             'Put Subtitles in correct location
             SubLoc = FileLoc & "Subtitles" & "\"
@@ -169,9 +173,9 @@ Partial Public Class Home
             If Dir(SubLoc, FileAttribute.Directory).Length = 0 Then MkDir(SubLoc)
 
             CurrentSubtitle = 1
-            For Each ListEntry As Object In lbSubtitles.Items
+            For Each ListEntry As Object In e.Argument(1)
                 ThisSub = ListEntry.ToString
-                NumSubtitles = lbSubtitles.Items.Count
+                NumSubtitles = e.Argument(1).Length
                 ' Files are named by position in the list, starting at 1, so the third entry is
                 ' saved as Subtitles\3.srt; an existing file of that name is overwritten or fails
                 ' according to Static_DownloadFile.
@@ -184,6 +188,7 @@ Partial Public Class Home
 
         Catch ex As Exception
             MessageBox.Show("ERROR: " & ex.ToString)
+            Throw
         End Try
 
     End Sub
@@ -198,7 +203,7 @@ Partial Public Class Home
         FormComponent_SetAccessible(txtLoc)
         FormComponent_SetAccessible(btn_BrowseLocation)
 
-        MessageBox.Show("Download Finished.")
+        If e.Error Is Nothing Then MessageBox.Show("Download Finished.")
     End Sub
 
 #End Region

@@ -31,6 +31,18 @@ Public Class SubtitleTests
                 Assert.Equal("Downloading...", home.lblStatus.Text)
                 Assert.Equal("Downloading..." & vbNewLine, home.txtLogBox.Text)
             End Sub)
+
+        ' A location where the folder can't be made fails without "Download Finished."; the next
+        ' transfer runs once.
+        Run(Sub() home.txtLoc.Text = Path.Combine(folder, "Subtitles", "1.srt"))
+        Post(Sub() home.btnGo.PerformClick())
+        Assert.StartsWith("ERROR: ", AnswerMessage())
+        Assert.True(WaitFor(Function() home.btnGo.Visible AndAlso Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.GetType().Name = "MessageBoxForm")))
+        Run(Sub() home.txtLoc.Text = folder)
+        Post(Sub() home.btnGo.PerformClick())
+        Assert.Equal("Download Finished.", AnswerMessage())
+        Assert.True(WaitFor(Function() Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.GetType().Name = "MessageBoxForm")))
+        Assert.Equal(String.Concat(Enumerable.Repeat("Downloading..." & vbNewLine, 3)), Run(Function() home.txtLogBox.Text))
     End Sub
 
     <Fact>

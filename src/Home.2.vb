@@ -251,7 +251,7 @@ Partial Public Class Home
         If TxtURL.Text = "" Then GoTo verg1
 
         If TxtURL.Text.Length >= 7 Then
-            If TxtURL.Text.Substring(0, 7) <> "http://" And TxtURL.Text.Substring(0, 8) <> "https://" Then
+            If Not TxtURL.Text.StartsWith("http://") And Not TxtURL.Text.StartsWith("https://") Then
                 TxtURL.Text = "http://" + TxtURL.Text
             End If
         Else
@@ -980,12 +980,14 @@ Partial Public Class Home
 
                 ext = URLC
 
-                ' The video id is the path after /video/ up to the first underscore, and it is
-                ' fetched through the embed page. Example: "/video/x1ab2c_title" gives "x1ab2c".
+                ' The video id is the path after /video/ up to the first underscore, if any, and it
+                ' is fetched through the embed page. Example: "/video/x1ab2c_title" gives "x1ab2c".
                 inizio = ext.IndexOf("/video/") + 7
                 ext = ext.Remove(0, inizio)
-                inizio = ext.IndexOf("_")
-                ext = ext.Remove(inizio)
+                If ext.Contains("_") Then
+                    inizio = ext.IndexOf("_")
+                    ext = ext.Remove(inizio)
+                End If
 
                 scansione = RiceviPagina("https://www.dailymotion.com/embed/video/" + ext)
                 HTML2 = scansione

@@ -525,7 +525,7 @@ Module Modulo
                 vettqueue(index1) = 255
             End If
             index1 += 1
-        Loop Until vettqueue(index1) = 255 Or index1 > 249
+        Loop Until index1 > 249 OrElse vettqueue(index1) = 255
         CHOOSEROAD()
     End Sub
 
@@ -747,14 +747,14 @@ Module Modulo
         id = id.Replace("%FF", "ÿ")
         id = id.Replace("%2C", ",")
         id = id.Replace("%26", "&")
-        id = id.Replace("%C2%A9", "©")
+        id = id.Replace("Â%A9", "©")
         If id.Contains("Ð%") Then
             id = id.Replace("Ð%97", "З")
             id = id.Replace("Ð%9D", "Н")
             id = id.Replace("Ð%9B", "Л")
             id = id.Replace("Ð%9E", "О")
             id = id.Replace("Ð%A4", "Ф")
-            id = id.Replace("Ð%BC", "С")
+            id = id.Replace("Ð%A1", "С")
             id = id.Replace("Ð%9F", "П")
             id = id.Replace("Ð%91", "Б")
             id = id.Replace("Ð%A2", "Т")
@@ -799,7 +799,7 @@ Module Modulo
             id = id.Replace("Ð%B3", "г")
             id = id.Replace("Ð%B9", "й")
             id = id.Replace("Ð%BC", "м")
-            id = id.Replace("D1%8B", "ы")
+            id = id.Replace("Ñ%8B", "ы")
             id = id.Replace("Ñ%86", "ц")
             id = id.Replace("Ð%B7", "з")
             id = id.Replace("Ñ%80", "р")
@@ -809,7 +809,7 @@ Module Modulo
             id = id.Replace("Ñ%83", "у")
             id = id.Replace("Ñ%86", "ц")
             id = id.Replace("Ñ%84", "ф")
-            id = id.Replace("Ñ%8C", "ё")
+            id = id.Replace("Ñ%91", "ё")
             id = id.Replace("Ð%B6", "ж")
             id = id.Replace("Ð%B1", "б")
             id = id.Replace("Ñ%88", "ш")

@@ -957,9 +957,8 @@ Partial Public Class Home
                             inizio = ext.IndexOf("&")
                             ext = ext.Remove(inizio)
                         Else
-                            ' The signature is the entry's last parameter and runs to its end.
-                            inizio = ext.Length
-                            ext = ext.Substring(0, inizio)
+                            ' The signature is the entry's last parameter and runs to its end, so
+                            ' ext stays as it is.
                         End If
 
                         scansionedef = scansionedef + "&" + ext

@@ -153,9 +153,9 @@ Module UiThread
         Return Run(Function() home.ProgressControl1.ListPX.Items.Cast(Of ListViewItem)().Select(Function(row) row.SubItems(2).Text).ToArray())
     End Function
 
-    ''' <summary>Waits until every row of the progress list is completed or cancelled.</summary>
+    ''' <summary>Waits until the progress list has rows and each is completed or cancelled.</summary>
     Public Sub WaitForDownloads(ByVal home As Home)
-        Assert.True(WaitFor(Function() Statuses(home).All(Function(s) s = vettlang(1) OrElse s = vettlang(20)), 60), "downloads did not end")
+        Assert.True(WaitFor(Function() Statuses(home).Any() AndAlso Statuses(home).All(Function(s) s = vettlang(1) OrElse s = vettlang(20)), 60), "downloads did not end")
     End Sub
 
     ''' <summary>

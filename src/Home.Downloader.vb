@@ -2782,7 +2782,7 @@ verg0:
     ''' <summary>
     ''' Only digits and backspace (code 8) are let through; codes 48 to 57 are '0' to '9'.
     ''' </summary>
-    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TxtParallel.KeyPress
+    Private Sub TxtParallel_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TxtParallel.KeyPress
         If Asc(e.KeyChar) <> 8 Then
             If Not (Asc(e.KeyChar) >= 48 And Asc(e.KeyChar) <= 57) Then
                 e.Handled = True

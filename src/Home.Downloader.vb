@@ -18,12 +18,9 @@ Partial Public Class Home
     Private Sub Home_FormClosing(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.FormClosing
         Dim strin As String
         Dim save As String = ""
-        ' With choose fixed to True, each Case compares its condition with True, so the first
-        ' checked option wins. If neither option is checked, save stays empty and the mode field
-        ' is written blank.
-        Dim choose As New Boolean
-        choose = True
-        Select Case choose
+        ' Each Case compares its condition with True, so the first checked option wins. If neither
+        ' option is checked, save stays empty and the mode field is written blank.
+        Select Case True
             Case Rdb1.Checked = True
                 save = "1"
             Case Rdb2.Checked = True
@@ -289,9 +286,7 @@ Partial Public Class Home
         Dim lung, i, x As Integer
 
         ' Select Case True: each Case is a condition, and the first one that holds runs.
-        Dim yout As New Boolean
-        yout = True
-        Select Case yout
+        Select Case True
             Case URLC.Contains("youtube.com")
 
                 scansione = RiceviPagina(URLC)
@@ -1017,9 +1012,8 @@ Partial Public Class Home
                             lung = scansionedef.IndexOf("?") - 4
                             ext = scansionedef.Substring(lung, 4)
 
-                            yout = True
                             ' If no size matches, qual keeps the value from the previous entry.
-                            Select Case yout
+                            Select Case True
                                 Case scansionedef.Contains("512x384")
                                     qual = "380p"
                                 Case scansionedef.Contains("320x240")
@@ -1083,8 +1077,7 @@ Partial Public Class Home
                         inizio = scansionedef.LastIndexOf(".")
                         ext = scansionedef.Substring(inizio, 4)
 
-                        yout = True
-                        Select Case yout
+                        Select Case True
                             Case scansionedef.Contains(".360.")
                                 qual = "360p"
                             Case scansionedef.Contains(".240.")
@@ -1219,8 +1212,7 @@ Partial Public Class Home
                     inizio = scansione.IndexOf("profile"":") + 9
                     risu = scansione.Substring(inizio, 3)
 
-                    yout = True
-                    Select Case yout
+                    Select Case True
                         Case risu.Contains("116")
                             qual = "mobile quality"
                         Case risu.Contains("112")
@@ -2109,9 +2101,7 @@ Partial Public Class Home
         ' or will through WB2, so they wait for CmdDownload02. Every other site reached this point
         ' with one name and one link and goes straight to GODOWNLOADER. A new site that fills the
         ' lists must be added here as well, or it would be sent with an empty name and link.
-        Dim jalvaza As Boolean
-        jalvaza = True
-        Select Case jalvaza
+        Select Case True
 
             Case URLC.Contains("notsupportedsunboxsoftw@#")
 
@@ -2184,9 +2174,7 @@ verg0:
 
         If URLC <> "" Then
 
-            Dim jalvaza As Boolean
-            jalvaza = True
-            Select Case jalvaza
+            Select Case True
 
                 Case URLC.Contains("dailymotion.")
 

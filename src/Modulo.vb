@@ -636,10 +636,8 @@ Module Modulo
         ElseIf Home.Rdb2.Checked = True Then
             ' An empty downloader path does nothing and shows no message.
             If Home.TxtDownloaderPath.Text <> "" Then
-                Dim x As Boolean
-                x = True
-                Select Case x
-                    ' Select Case on True runs the first Case whose expression is True. Only links
+                Select Case True
+                    ' Select Case True runs the first Case whose expression is True. Only links
                     ' containing "youtube" are changed; any other link is passed on as is.
                     Case FinalURL.Contains("youtube")
                         id = LastUrl

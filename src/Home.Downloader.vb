@@ -354,9 +354,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "source=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "source=" + ext
                         ElseIf riga.Contains("?source=") Then
                             temppos = riga.IndexOf("?source=") + 8
                             ext = riga.Remove(0, temppos)
@@ -366,9 +364,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "source=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "source=" + ext
                         End If
 
                         If riga.Contains("&factor=") Then
@@ -380,9 +376,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&factor=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&factor=" + ext
                         ElseIf riga.Contains("?factor=") Then
                             temppos = riga.IndexOf("?factor=") + 8
                             ext = riga.Remove(0, temppos)
@@ -392,9 +386,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&factor=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&factor=" + ext
                         End If
 
                         If riga.Contains("&algorithm=") Then
@@ -406,9 +398,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&algorithm=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&algorithm=" + ext
                         ElseIf riga.Contains("?algorithm=") Then
                             temppos = riga.IndexOf("?algorithm=") + 11
                             ext = riga.Remove(0, temppos)
@@ -418,9 +408,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&algorithm=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&algorithm=" + ext
                         End If
 
                         If riga.Contains("&burst=") Then
@@ -432,9 +420,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&burst=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&burst=" + ext
                         ElseIf riga.Contains("?burst=") Then
                             temppos = riga.IndexOf("?burst=") + 7
                             ext = riga.Remove(0, temppos)
@@ -444,9 +430,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&burst=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&burst=" + ext
                         End If
 
                         If riga.Contains("&ipbits=") Then
@@ -458,9 +442,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&ipbits=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&ipbits=" + ext
                         ElseIf riga.Contains("?ipbits=") Then
                             temppos = riga.IndexOf("?ipbits=") + 8
                             ext = riga.Remove(0, temppos)
@@ -470,9 +452,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&ipbits=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&ipbits=" + ext
                         End If
 
                         If riga.Contains("&ratebypass=") Then
@@ -484,9 +464,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&ratebypass=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&ratebypass=" + ext
                         ElseIf riga.Contains("?ratebypass=") Then
                             temppos = riga.IndexOf("?ratebypass=") + 12
                             ext = riga.Remove(0, temppos)
@@ -496,9 +474,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&ratebypass=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&ratebypass=" + ext
                         End If
 
                         If riga.Contains("&sparams=") Then
@@ -510,9 +486,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&sparams=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&sparams=" + ext
                         ElseIf riga.Contains("?sparams=") Then
                             temppos = riga.IndexOf("?sparams=") + 9
                             ext = riga.Remove(0, temppos)
@@ -522,9 +496,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&sparams=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&sparams=" + ext
                         End If
 
                         If riga.Contains("&ip=") Then
@@ -536,9 +508,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&ip=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&ip=" + ext
                         ElseIf riga.Contains("?ip=") Then
                             temppos = riga.IndexOf("?ip=") + 4
                             ext = riga.Remove(0, temppos)
@@ -548,9 +518,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&ip=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&ip=" + ext
                         End If
 
                         If riga.Contains("&key=") Then
@@ -562,9 +530,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&key=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&key=" + ext
                         ElseIf riga.Contains("?key=") Then
                             temppos = riga.IndexOf("?key=") + 5
                             ext = riga.Remove(0, temppos)
@@ -574,9 +540,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&key=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&key=" + ext
                         End If
 
                         If riga.Contains("&upn=") Then
@@ -588,9 +552,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&upn=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&upn=" + ext
                         ElseIf riga.Contains("?upn=") Then
                             temppos = riga.IndexOf("?upn=") + 5
                             ext = riga.Remove(0, temppos)
@@ -600,9 +562,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&upn=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&upn=" + ext
                         End If
 
                         If riga.Contains("&fexp=") Then
@@ -614,9 +574,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&fexp=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&fexp=" + ext
                         ElseIf riga.Contains("?fexp=") Then
                             temppos = riga.IndexOf("?fexp=") + 6
                             ext = riga.Remove(0, temppos)
@@ -626,9 +584,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&fexp=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&fexp=" + ext
                         End If
 
                         If riga.Contains("&cp=") Then
@@ -640,9 +596,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&cp=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&cp=" + ext
                         ElseIf riga.Contains("?cp=") Then
                             temppos = riga.IndexOf("?cp=") + 4
                             ext = riga.Remove(0, temppos)
@@ -652,9 +606,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&cp=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&cp=" + ext
                         End If
 
                         If riga.Contains("&sver=") Then
@@ -666,9 +618,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&sver=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&sver=" + ext
                         ElseIf riga.Contains("?sver=") Then
                             temppos = riga.IndexOf("?sver=") + 6
                             ext = riga.Remove(0, temppos)
@@ -678,9 +628,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&sver=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&sver=" + ext
                         End If
 
                         If riga.Contains("&mt=") Then
@@ -692,9 +640,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&mt=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&mt=" + ext
                         ElseIf riga.Contains("?mt=") Then
                             temppos = riga.IndexOf("?mt=") + 4
                             ext = riga.Remove(0, temppos)
@@ -704,9 +650,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&mt=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&mt=" + ext
                         End If
 
                         If riga.Contains("&expire=") Then
@@ -718,9 +662,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&expire=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&expire=" + ext
                         ElseIf riga.Contains("?expire=") Then
                             temppos = riga.IndexOf("?expire=") + 8
                             ext = riga.Remove(0, temppos)
@@ -730,9 +672,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&expire=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&expire=" + ext
                         End If
 
                         If riga.Contains("&id=") Then
@@ -744,9 +684,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&id=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&id=" + ext
                         ElseIf riga.Contains("?id=") Then
                             temppos = riga.IndexOf("?id=") + 4
                             ext = riga.Remove(0, temppos)
@@ -756,9 +694,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&id=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&id=" + ext
                         End If
 
                         If riga.Contains("&mv=") Then
@@ -770,9 +706,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&mv=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&mv=" + ext
                         ElseIf riga.Contains("?mv=") Then
                             temppos = riga.IndexOf("?mv=") + 4
                             ext = riga.Remove(0, temppos)
@@ -782,9 +716,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&mv=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&mv=" + ext
                         End If
 
                         If riga.Contains("&ms=") Then
@@ -796,9 +728,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&ms=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&ms=" + ext
                         ElseIf riga.Contains("?ms=") Then
                             temppos = riga.IndexOf("?ms=") + 4
                             ext = riga.Remove(0, temppos)
@@ -808,9 +738,7 @@ Partial Public Class Home
                                 ext = ext.Remove(temppos)
                             End If
 
-                            Dim x0 As String
-                            x0 = "&ms=" + ext
-                            scansionedef = scansionedef + x0
+                            scansionedef = scansionedef + "&ms=" + ext
                         End If
 
                         ' itag is read in both forms. Its value picks the extension and label
@@ -828,9 +756,7 @@ Partial Public Class Home
                             temppos = ext.IndexOf("&")
                             ext = ext.Remove(temppos)
                         End If
-                        Dim x1 As String
-                        x1 = "&itag=" + ext
-                        scansionedef = scansionedef + x1
+                        scansionedef = scansionedef + "&itag=" + ext
 
                         qual = ext
 

@@ -15,7 +15,6 @@ Public Class about
         Dim READER As System.IO.StreamReader
         Dim DATISTREAM As System.IO.Stream = Nothing
         Dim STRDATI As String = ""
-        Dim STRINTESTA As String = ""
 
 
         ' DirectCast throws InvalidCastException unless the address is http or https.
@@ -35,10 +34,6 @@ Public Class about
 
         'INVIO LA RICHIESTA E RICEVO LA RISPOSTA
         RISPOSTA = RICHIESTA.GetResponse()
-
-
-        'RICEVO L'INTESTAZIONE
-        STRINTESTA = RISPOSTA.Headers.ToString()
 
 
         'DEFINISCO UNA VARIABILE STREAM  

@@ -26,12 +26,6 @@ Partial Public Class Home
             Case Rdb2.Checked = True
                 save = "2"
         End Select
-        Dim updtgg As Boolean
-        If ChkUpdt.Checked = True Then
-            updtgg = True
-        Else
-            updtgg = False
-        End If
         ' One line with fields separated by ",#@,": mode, external program path, download folder,
         ' language index, parallel count, widths of progress columns 0 to 5, and the update flag.
         ' A path that contains ",#@," would shift every later field on reload. Concatenating the
@@ -40,7 +34,7 @@ Partial Public Class Home
             CmbLang.SelectedIndex & ",#@," & TxtParallel.Text & ",#@," & ProgressControl1.ListPX.Columns(0).Width & ",#@," & _
             ProgressControl1.ListPX.Columns(1).Width & ",#@," & ProgressControl1.ListPX.Columns(2).Width & ",#@," & _
             ProgressControl1.ListPX.Columns(3).Width & ",#@," & ProgressControl1.ListPX.Columns(4).Width & ",#@," & _
-            ProgressControl1.ListPX.Columns(5).Width & ",#@," & updtgg
+            ProgressControl1.ListPX.Columns(5).Width & ",#@," & ChkUpdt.Checked
         ' False overwrites the file rather than appending, so only the current settings remain.
         strin = Application.StartupPath & "\config.ini"
         Dim writer As New System.IO.StreamWriter(strin, False)
@@ -283,7 +277,7 @@ Partial Public Class Home
 
         Dim inizio, temppos As Single
         Dim riga, ext, qual As String
-        Dim lung, i, x As Integer
+        Dim lung As Integer
 
         ' Select Case True: each Case is a condition, and the first one that holds runs.
         Select Case True
@@ -1274,7 +1268,6 @@ Partial Public Class Home
                     inizio = CType(nomedef, Integer)
                     inizio = CType(inizio / lung, Integer)
 
-                    inizio = inizio
                     If inizio < 50 Then
                         ext = "low"
                     ElseIf inizio >= 50 AndAlso inizio <= 100 Then
@@ -1880,7 +1873,6 @@ Partial Public Class Home
                     scansionedef = scansione.Substring(0, inizio)
 
 
-                    ext = ext
                     lung = ext.Length - 4
                     nomedef = ext.Substring(lung, 4)
 

@@ -151,11 +151,9 @@ Partial Public Class Home
         ''call a delegate for lblStatus_ModifyText
         RaiseEvent updt_Delegate_DoWork_Download(lblStatus, "Downloading...")
 
-        Dim ByteCount As Integer
         Dim ThisSub As String
         Dim FileLoc As String
         Dim SubLoc As String
-        Dim NumSubtitles As Integer
         Dim CurrentSubtitle As Integer
         Dim SubtitleFile As String
 
@@ -175,7 +173,6 @@ Partial Public Class Home
             CurrentSubtitle = 1
             For Each ListEntry As Object In e.Argument(1)
                 ThisSub = ListEntry.ToString
-                NumSubtitles = e.Argument(1).Length
                 ' Files are named by position in the list, starting at 1, so the third entry is
                 ' saved as Subtitles\3.srt; an existing file of that name is overwritten or fails
                 ' according to Static_DownloadFile.

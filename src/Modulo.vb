@@ -536,8 +536,7 @@ Module Modulo
     ''' slot.
     ''' </summary>
     Public Sub GODOWNLOADER(ByVal id As String, ByVal FinalURL As String, ByVal LastUrl As String)
-        Dim cont, cont2, index1, index2, parallelX As Byte
-        Dim ext As ListViewItem
+        Dim cont, cont2, index1, index2 As Byte
         If Home.Rdb1.Checked = True Then
             ' Row indexes are held as Byte, with 255 as the free marker, and the queue has 250
             ' places, so no row is added past index 254 or to a full queue.
@@ -880,14 +879,12 @@ Module Modulo
         Dim consenso As String = ""
         Dim header As System.IO.Stream = Nothing
         Dim h As Net.WebResponse = Nothing
-        Dim s As String = ""
         Dim lettore As IO.StreamReader = Nothing
         Dim cx As Net.HttpWebRequest
         cx = CType(Net.WebRequest.Create(INDIRIZZO), Net.HttpWebRequest)
         cx.Timeout = 30000
         cx.UserAgent = "UserAgent"
         h = cx.GetResponse()
-        s = h.Headers.ToString()
         header = h.GetResponseStream()
         lettore = New IO.StreamReader(header, System.Text.Encoding.UTF8)
         consenso = lettore.ReadToEnd()

@@ -49,7 +49,7 @@ Partial Public Class Home
         Dim writer2 As New System.IO.StreamWriter(strin, False)
         Dim x As Integer
         For x = 0 To Controldcompleted1.ListDX.Items.Count - 1
-            save = Controldcompleted1.ListDX.Items(x).Text.ToString & ",#@," & Controldcompleted1.ListDX.Items(x).SubItems(1).Text.ToString
+            save = Controldcompleted1.ListDX.Items(x).Text & ",#@," & Controldcompleted1.ListDX.Items(x).SubItems(1).Text
             writer2.WriteLine(save)
         Next
         writer2.Flush()
@@ -249,7 +249,7 @@ Partial Public Class Home
             GoTo verg0
         End If
 
-        Dim URLC As String = TxtURL.Text.ToString
+        Dim URLC As String = TxtURL.Text
 
         LastUrl = URLC
 

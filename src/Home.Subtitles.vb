@@ -237,8 +237,7 @@ Partial Public Class Home
         If FormComponent.InvokeRequired Then
             FormComponent.Invoke(New FormComponent_SetNotAccessible_D(AddressOf FormComponent_SetNotAccessible), New Object() {FormComponent})
         Else
-            ' The 0 converts to False, hiding the control.
-            FormComponent.Visible = 0
+            FormComponent.Visible = False
         End If
     End Sub
 
@@ -246,8 +245,7 @@ Partial Public Class Home
         If FormComponent.InvokeRequired Then
             FormComponent.Invoke(New FormComponent_SetAccessible_D(AddressOf FormComponent_SetAccessible), New Object() {FormComponent})
         Else
-            ' The 1 converts to True, showing the control again.
-            FormComponent.Visible = 1
+            FormComponent.Visible = True
         End If
     End Sub
 #End Region

@@ -92,7 +92,7 @@ Module Modulo
     ''' </summary>
     Public Sub W_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles W.DownloadFileCompleted
         Dim xi, parallelX As Byte
-        Dim ext As ListViewItem
+        Dim itemDX As ListViewItem
         xi = 0
         If semaforoCL = False Then
             Home.T0.Enabled = False
@@ -100,8 +100,8 @@ Module Modulo
             If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
-                ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
-                ext.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
+                itemDX = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
+                itemDX.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
 
                 ' The slot is freed before the count below and before SMISTAMENTOCODA, which looks
                 ' for the first slot holding 255. Without this, the next queued row would find no
@@ -169,7 +169,7 @@ Module Modulo
     ''' </summary>
     Public Sub W1_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles W1.DownloadFileCompleted
         Dim xi, parallelX As Byte
-        Dim ext As ListViewItem
+        Dim itemDX As ListViewItem
         xi = 1
         If semaforoCL = False Then
             Home.T1.Enabled = False
@@ -177,8 +177,8 @@ Module Modulo
             If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
-                ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
-                ext.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
+                itemDX = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
+                itemDX.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
 
                 vettprogindex(xi) = 255
                 parallelX = 0
@@ -239,7 +239,7 @@ Module Modulo
     ''' </summary>
     Public Sub W2_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles W2.DownloadFileCompleted
         Dim xi, parallelX As Byte
-        Dim ext As ListViewItem
+        Dim itemDX As ListViewItem
         xi = 2
         If semaforoCL = False Then
             Home.T2.Enabled = False
@@ -247,8 +247,8 @@ Module Modulo
             If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
-                ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
-                ext.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
+                itemDX = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
+                itemDX.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
 
                 vettprogindex(xi) = 255
                 parallelX = 0
@@ -308,7 +308,7 @@ Module Modulo
     ''' </summary>
     Public Sub W3_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles W3.DownloadFileCompleted
         Dim xi, parallelX As Byte
-        Dim ext As ListViewItem
+        Dim itemDX As ListViewItem
         xi = 3
         If semaforoCL = False Then
             Home.T3.Enabled = False
@@ -316,8 +316,8 @@ Module Modulo
             If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
-                ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
-                ext.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
+                itemDX = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
+                itemDX.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
 
                 vettprogindex(xi) = 255
                 parallelX = 0
@@ -377,7 +377,7 @@ Module Modulo
     ''' </summary>
     Public Sub W4_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles W4.DownloadFileCompleted
         Dim xi, parallelX As Byte
-        Dim ext As ListViewItem
+        Dim itemDX As ListViewItem
         xi = 4
         If semaforoCL = False Then
             Home.T4.Enabled = False
@@ -385,8 +385,8 @@ Module Modulo
             If e.Error IsNot Nothing Or e.Cancelled Then Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(20)
             If Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text <> vettlang(20) Then
                 Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(2).Text = vettlang(1)
-                ext = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
-                ext.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
+                itemDX = Home.Controldcompleted1.ListDX.Items.Add(DateTime.UtcNow.ToString())
+                itemDX.SubItems.Add(Home.ProgressControl1.ListPX.Items(vettprogindex(xi)).SubItems(0).Text)
 
                 vettprogindex(xi) = 255
                 parallelX = 0

@@ -239,14 +239,14 @@ Partial Public Class Home
     Private Sub CmdDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDownload.Click
 
         ' Empty input shows vettlang(7). Input shorter than 7 characters ends without a message.
-        If TxtURL.Text = "" Then GoTo verg1
+        If TxtURL.Text = "" Then GoTo EmptyAddress
 
         If TxtURL.Text.Length >= 7 Then
             If Not TxtURL.Text.StartsWith("http://") And Not TxtURL.Text.StartsWith("https://") Then
                 TxtURL.Text = "http://" + TxtURL.Text
             End If
         Else
-            GoTo verg0
+            GoTo Done
         End If
 
         Dim URLC As String = TxtURL.Text
@@ -2067,10 +2067,10 @@ Partial Public Class Home
         End Select
 
         ' Jumps over the empty-input message.
-        GoTo verg0
-verg1:
+        GoTo Done
+EmptyAddress:
         MsgBox(vettlang(7), MsgBoxStyle.Exclamation)
-verg0:
+Done:
     End Sub
 
     ''' <summary>
